@@ -2,7 +2,6 @@ Option Strict Off
 
 Imports System.Data.SqlClient
 Imports System.IO
-Imports System.String
 Imports Microsoft.Office.Interop
 Imports ADODB
 

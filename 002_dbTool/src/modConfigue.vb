@@ -12,7 +12,7 @@ Module ModConfigue
 
         Dim myFileInfo As FileInfo
         Dim myXMLNode As XmlNode
-        Dim myXmlDocument As New Xml.XmlDocument
+        Dim myXmlDocument As New System.Xml.XmlDocument
         Try
             ' Get the assembly that represents the executing application:
             myExecutingAssembly = Assembly.GetExecutingAssembly()
@@ -53,7 +53,7 @@ Module ModConfigue
         Dim myFileInfo As FileInfo
         Dim myXMLNode As XmlNode
         Dim strValue As String
-        Dim myXmlDocument As New Xml.XmlDocument
+        Dim myXmlDocument As New System.Xml.XmlDocument
         Try
             ' Get the assembly that represents the executing application:
             myExecutingAssembly = Assembly.GetExecutingAssembly()

@@ -23,7 +23,7 @@ Module modLicense
             'FIRST TIME THROUGH CODE
             If vDateOnRecord = vbNullString Then
                 ' Check if trial over during development
-                Dim strCnt As String = CryptDecrypt(Configuration.ConfigurationManager.AppSettings.Item("IniCnt"))
+                Dim strCnt As String = CryptDecrypt(ConfigurationManager.AppSettings.Item("IniCnt"))
                 If strCnt.Trim = "0" Or strCnt.Trim = "2" Then
                     SaveDate()
                     ini.WriteString("Data", "NbrDays", SimpleCrypt("0"))
