@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds everything and runs all tests under Mono and Xvfb, with the printer and a SQL Server
-# stand-in of their own (port 14330, databases in a new temporary folder). Names of test
+# stand-in of their own (port $SQLSTANDIN_TEST_PORT or 14330, databases in a new temporary folder). Names of test
 # classes given as arguments run only those. The last line says "N passed, N failed".
 set -u
 cd "$(dirname "$0")" && root=$(pwd)
@@ -9,7 +9,7 @@ for project in 002_dbTool/tests/dbTool.Tests.vbproj 001_EldaRelForms/example/Eld
 done
 dotnet build stubs/SqlServerStandIn -c Release -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 . stubs/services.sh
-export SQLSTANDIN_TEST_PORT=14330 SQLSTANDIN_TEST_DATA=$(mktemp -d) SQLSTANDIN_TEST_PASSWORD=dbTool-test-1
+export SQLSTANDIN_TEST_PORT=${SQLSTANDIN_TEST_PORT:-14330} SQLSTANDIN_TEST_DATA=$(mktemp -d) SQLSTANDIN_TEST_PASSWORD=dbTool-test-1
 start_printer
 start_sql_standin $SQLSTANDIN_TEST_PORT "$SQLSTANDIN_TEST_DATA" sa $SQLSTANDIN_TEST_PASSWORD || { echo "0 passed, 1 failed"; exit 1; }
 export MONO_IOMAP=all

@@ -4,6 +4,9 @@ Public Class frmKeyCode
     Private mbValid As Boolean
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        ' Close ends ShowDialog before the form is disposed; under Mono, disposing alone leaves the
+        ' forms that ShowDialog disabled disabled.
+        Me.Close()
         If Not mbValid Then
             ' Inside the trial (fewer than 31 days) or with a key already accepted, closing only
             ' disposes the form; otherwise End stops the whole application. Or evaluates both

@@ -2,6 +2,9 @@ Public Class frmRegister
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         ' ControlBox is False, so this button is the form's only way to close itself.
+        ' Close ends ShowDialog before the form is disposed; under Mono, disposing alone leaves the
+        ' forms that ShowDialog disabled disabled.
+        Me.Close()
         Me.Dispose()
     End Sub
 

@@ -12,6 +12,7 @@ Public Class StartupTests
         Assert.AreEqual("30 Days left on your demo version.", StartProgram())
         Assert.IsTrue(File.Exists(IniPath))
         Assert.AreEqual(6, MainForm.tabDb.TabPages.Count)
+        Assert.IsTrue(MainForm.Enabled)
     End Sub
 
     <Test>
@@ -31,14 +32,14 @@ Public Class StartupTests
     End Sub
 
     ''' <summary>
-    ''' Runs the check and returns what the registration dialog says. The dialog is disposed, not
-    ''' closed, since its Close ends the program when no trial days are left.
+    ''' Runs the check and returns what the registration dialog says. The dialog is closed
+    ''' without its Close button, which ends the program when no trial days are left.
     ''' </summary>
     Private Function ExpiredText() As String
         Dim strText As String = Nothing
         Dialogs.OnShown(Of frmKeyCode)(Sub(f)
                                            strText = f.txtStatusBar.Text
-                                           f.Dispose()
+                                           f.Close()
                                        End Sub)
         Global.dbTool.modLicense.CheckIfOkToStart()
         Return strText

@@ -46,6 +46,46 @@ Module TestSupport
         Return strDays
     End Function
 
+    Public Sub EnsureProgramStarted()
+        If Global.dbTool.My.MyProject.Forms.m_frmDB Is Nothing OrElse Not MainForm.Visible Then StartProgram()
+    End Sub
+
+    ''' <summary>
+    ''' Makes an empty database NAME in the SQL Server stand-in that test.sh started, and returns
+    ''' the server ("127.0.0.1,PORT") that reaches it with the login sa and Password.
+    ''' </summary>
+    Public Function NewDatabase(ByVal strName As String) As String
+        File.WriteAllBytes(Path.Combine(Environ("SQLSTANDIN_TEST_DATA"), strName & ".db"), New Byte() {})
+        Return "127.0.0.1," & Environ("SQLSTANDIN_TEST_PORT")
+    End Function
+
+    Public ReadOnly Property Password As String
+        Get
+            Return Environ("SQLSTANDIN_TEST_PASSWORD")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Connects the program to a new database as a user does on the db Connection tab: New, the
+    ''' record's fields, Save, then Set db Connection.
+    ''' </summary>
+    Public Sub Connect(ByVal strDatabase As String)
+        EnsureProgramStarted()
+        Dim strServer As String = NewDatabase(strDatabase)
+        With MainForm
+            .tabDb.SelectedIndex = 0
+            .btnNew.PerformClick()
+            .txtName.Text = strDatabase
+            .txtServer.Text = strServer
+            .txtDb.Text = strDatabase
+            .rbSql.Checked = True
+            .txtUid.Text = "sa"
+            .txtPwd.Text = Password
+            .btnAddElement.PerformClick()
+            .btndbDefault.PerformClick()
+        End With
+    End Sub
+
     ''' <summary>
     ''' Closes the main form as Exit does, so that the next StartProgram loads a new one.
     ''' </summary>
