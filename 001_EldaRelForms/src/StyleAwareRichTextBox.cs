@@ -30,6 +30,10 @@ namespace EldaRel.Forms
         /// </summary>
         public void AppendStylizedText(string text, Font font)
         {
+            // Under Mono, text appended while a selection ends at the end of the text shifts that
+            // selection's formatting, so the last styled run would lose it; the caret goes to the
+            // end first.
+            Select(TextLength, 0);
             AppendText(text);
             // AppendText leaves the caret at the end, so stepping back by the length selects
             // exactly the appended run.
