@@ -98,6 +98,16 @@ namespace EldaRel.Forms
             hilighting = false;
         }
 
+        /// <summary>
+        /// Loads the file as RichTextBox.LoadFile does. Mono does not raise TextChanged for a loaded
+        /// file, so it is raised here, as on Windows, and the loaded text is coloured.
+        /// </summary>
+        public new void LoadFile(string path)
+        {
+            base.LoadFile(path);
+            OnTextChanged(EventArgs.Empty);
+        }
+
         protected override void OnTextChanged(EventArgs e)
         {
             base.OnTextChanged(e);
