@@ -68,7 +68,7 @@ Module Xml
                     .rbSql.Checked = True
                     .rbWindow.Checked = False
                     .txtUid.Text = mThisRec.Item("Uid").FirstChild.Value
-                    .txtPwd.Text = mThisRec.Item("Password").FirstChild.Value
+                    .txtPwd.Text = SimpleCrypt(mThisRec.Item("Password").FirstChild.Value)
                 End If
             End With
             DisplayRecord = ctr
