@@ -21,6 +21,7 @@ Module Program
             Dim methods = fixture.GetMethods().OrderBy(Function(m) m.MetadataToken).ToList()
             For Each test In methods.Where(Function(m) m.IsDefined(GetType(TestAttribute), False))
                 Dim strFailure As String = Nothing
+                Internal.TestExecutionContext.CurrentContext.CurrentResult.AssertionResults.Clear()
                 Try
                     Invoke(instance, methods, GetType(SetUpAttribute))
                     test.Invoke(instance, Nothing)
