@@ -68,7 +68,7 @@ Module Xml
                     .rbSql.Checked = True
                     .rbWindow.Checked = False
                     .txtUid.Text = mThisRec.Item("Uid").FirstChild.Value
-                    .txtPwd.Text = mThisRec.Item("Password").FirstChild.Value
+                    .txtPwd.Text = SimpleCrypt(mThisRec.Item("Password").FirstChild.Value)
                 End If
             End With
             DisplayRecord = ctr
@@ -104,7 +104,7 @@ Module Xml
                 If DisplayRecord(mintRecNbr) > mintRecNbr Then
                     Beep()
                     DisPlayMsg("Beginning of records.", "")
-                    mintRecNbr = mintRecNbr + 1
+                    mintRecNbr = DisplayRecord(mintRecNbr + 1)
                     Return
                 End If
             Else

@@ -1,0 +1,91 @@
+''' <summary>
+''' Connection String Maintenance on the db Connection tab: records saved to, updated in and
+''' deleted from ConnectionStrings.xml, walked with First, Previous, Next and Last, and refused
+''' with a field missing. Records already there (from other fixtures) are left as they are.
+''' </summary>
+<Order(40)>
+Public Class ConnectionRecordTests
+
+    <Test>
+    Public Sub RecordsAreSavedWalkedUpdatedAndDeleted()
+        Dim intBefore As Integer = Records().Count
+        Add("UrSql", "srv1", "db1", "pw1")
+        Add("UrWin", "srv2", "db2", Nothing)
+        Assert.IsFalse(MainForm.txtUid.Enabled Or MainForm.txtPwd.Enabled)
+        Dim r = Records()
+        Assert.AreEqual(intBefore + 2, r.Count)
+        Assert.AreEqual({"UrSql", "srv1", "db1", "sa", SimpleCrypt("pw1"), "N"}, r(intBefore).Elements.Select(Function(e) e.Value))
+        Assert.AreEqual({"UrWin", "Blank", SimpleCrypt("Blank")}, {r.Last.<Name>.Value, r.Last.<Uid>.Value, r.Last.<Password>.Value})
+
+        ' Walking to the end and back shows each record once; Save then leaves the first as it was.
+        Dim names As New List(Of String)
+        MainForm.btnFirstConnectionStr.PerformClick()
+        Do
+            names.Add(MainForm.txtName.Text)
+            MainForm.btnNext.PerformClick()
+        Loop Until MainForm.txtStatusBar.Text = "End of records." Or names.Count > 99
+        Assert.AreEqual(r.Select(Function(e) e.<Name>.Value), names)
+        Do
+            MainForm.btnPrevious.PerformClick()
+        Loop Until MainForm.txtStatusBar.Text = "Beginning of records." Or names.Remove(MainForm.txtName.Text) = False
+        Assert.AreEqual(r(0).<Name>.Value, MainForm.txtName.Text)
+        MainForm.btnAddElement.PerformClick()
+        Assert.AreEqual(r.Select(Function(e) e.ToString()), Records().Select(Function(e) e.ToString()))
+
+        MainForm.btnLastConnectionStr.PerformClick()
+        Dialogs.MessageBoxAnswer = DialogResult.Cancel
+        MainForm.btnRemoveElement.PerformClick()
+        Assert.AreEqual("UrWin", MainForm.txtName.Text)
+        Dialogs.MessageBoxAnswer = DialogResult.OK
+        MainForm.btnRemoveElement.PerformClick()
+        Assert.AreEqual({"Delete this record?", "Delete this record?"}, Dialogs.Messages)
+        Assert.AreEqual("UrSql", MainForm.txtName.Text)
+        MainForm.btnNext.PerformClick()
+        Assert.AreEqual("End of records.", MainForm.txtStatusBar.Text)
+
+        ' Saving the record shown updates it and keeps its password.
+        MainForm.txtServer.Text = "srv9"
+        MainForm.btnAddElement.PerformClick()
+        Assert.AreEqual({"srv9", SimpleCrypt("pw1")}, {Records().Last.<Server>.Value, Records().Last.<Password>.Value})
+
+        MainForm.btnRemoveElement.PerformClick()
+        StopProgram()
+        Assert.AreEqual(intBefore, Records().Count)
+    End Sub
+
+    <Test>
+    Public Sub RecordWithAFieldMissingIsRefused()
+        Dim intBefore As Integer = Records().Count
+        Add("UrNoServer", "", "db1", "pw1")
+        Assert.AreEqual(" Server name is missing. ", MainForm.txtStatusBar.Text)
+        Add("UrNoLogin", "srv1", "db1", "")
+        Assert.AreEqual(" User Name is missing.  Password is missing. ", MainForm.txtStatusBar.Text)
+        Assert.AreEqual(intBefore, Records().Count)
+    End Sub
+
+    ''' <summary>New, the fields, then Save; a password of Nothing chooses Windows Authentication.</summary>
+    Private Sub Add(ByVal strName As String, ByVal strServer As String, ByVal strDb As String, ByVal strPwd As String)
+        EnsureProgramStarted()
+        With MainForm
+            .tabDb.SelectedIndex = 0
+            .btnNew.PerformClick()
+            .txtName.Text = strName
+            .txtServer.Text = strServer
+            .txtDb.Text = strDb
+            If strPwd Is Nothing Then .rbWindow.Checked = True Else .rbSql.Checked = True
+            If strPwd <> "" Then .txtUid.Text = "sa"
+            .txtPwd.Text = strPwd
+            .btnAddElement.PerformClick()
+        End With
+    End Sub
+
+    Private Function Records() As List(Of System.Xml.Linq.XElement)
+        Return System.Xml.Linq.XElement.Load(Global.dbTool.Xml.mXmlFilePath).<String>.ToList()
+    End Function
+
+    <SetUp, TearDown>
+    Public Sub ClearDialogs()
+        Dialogs.Clear()
+    End Sub
+
+End Class
