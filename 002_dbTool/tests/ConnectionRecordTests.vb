@@ -25,10 +25,10 @@ Public Class ConnectionRecordTests
             MainForm.btnNext.PerformClick()
         Loop Until MainForm.txtStatusBar.Text = "End of records." Or names.Count > 99
         Assert.AreEqual(r.Select(Function(e) e.<Name>.Value), names)
-        Do
+        For Each strName In names
             MainForm.btnPrevious.PerformClick()
-        Loop Until MainForm.txtStatusBar.Text = "Beginning of records." Or names.Remove(MainForm.txtName.Text) = False
-        Assert.AreEqual(r(0).<Name>.Value, MainForm.txtName.Text)
+        Next
+        Assert.AreEqual({"Beginning of records.", names(0)}, {MainForm.txtStatusBar.Text, MainForm.txtName.Text})
         MainForm.btnAddElement.PerformClick()
         Assert.AreEqual(r.Select(Function(e) e.ToString()), Records().Select(Function(e) e.ToString()))
 
