@@ -30,7 +30,7 @@ Public Module modUtilies
 
         Dim strPath As String = Application.ExecutablePath
         Dim strExeName As String = Application.ProductName & ".EXE"
-        strPath = Replace(strPath, strExeName, "")
+        strPath = Replace(strPath, strExeName, "", , , CompareMethod.Text)
 
         If strLogName = String.Empty Then strLogName = "ErrorLog.txt"
         Dim writer As System.IO.StreamWriter = System.IO.File.AppendText(strPath & strLogName)
