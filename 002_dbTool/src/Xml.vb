@@ -104,7 +104,7 @@ Module Xml
                 If DisplayRecord(mintRecNbr) > mintRecNbr Then
                     Beep()
                     DisPlayMsg("Beginning of records.", "")
-                    mintRecNbr = mintRecNbr + 1
+                    mintRecNbr = DisplayRecord(mintRecNbr + 1)
                     Return
                 End If
             Else
