@@ -8,6 +8,8 @@ Public Class ConnectionRecordTests
 
     <Test>
     Public Sub RecordsAreSavedWalkedUpdatedAndDeleted()
+        ' A deletion reaches the file when the program closes, so the file is brought up to date first.
+        StopProgram()
         Dim intBefore As Integer = Records().Count
         Add("UrSql", "srv1", "db1", "pw1")
         Add("UrWin", "srv2", "db2", Nothing)

@@ -44,7 +44,8 @@ Public Class LinkTests
             If File.Exists(mFolder & "/opened") Then opened = File.ReadAllLines(mFolder & "/opened")
             If opened.Length = expected.Length Then Exit For
         Next
-        Assert.AreEqual(expected, opened)
+        ' Each recorder runs as a process of its own, so the records may come in any order.
+        CollectionAssert.AreEquivalent(expected, opened)
     End Sub
 
     <TearDown>

@@ -114,19 +114,30 @@ Module PrintSupport
     ''' </summary>
     Public Function PdfOf(ByVal action As Action, Optional ByVal intSeconds As Integer = 30) As String
         Dim strFolder As String = Path.Combine(Environ("HOME"), "PDF")
+        ' An earlier job still in CUPS's queue would land as a new PDF too: wait for the queue first.
+        For intTry As Integer = 1 To 120
+            If Run("lpstat", "-o") = "" Then Exit For
+            Pump(250)
+        Next
         Dim old As String() = Directory.CreateDirectory(strFolder).GetFiles().Select(Function(f) f.Name).ToArray()
         action()
         Dim dtmEnd As Date = Now.AddSeconds(intSeconds)
         Do
             Pump(250)
             For Each strFile As String In Directory.GetFiles(strFolder).Where(Function(f) Not old.Contains(Path.GetFileName(f)))
-                Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & strFile & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                Dim strText As String = p.StandardOutput.ReadToEnd()
-                p.WaitForExit()
-                If p.ExitCode = 0 Then Return strText
+                Dim strText As String = Run("pdftotext", "-layout """ & strFile & """ -")
+                If strText IsNot Nothing Then Return strText
             Next
         Loop While Now < dtmEnd
         Return Nothing
+    End Function
+
+    ''' <summary>The program's output, or Nothing when it fails.</summary>
+    Private Function Run(ByVal strProgram As String, ByVal strArguments As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo(strProgram, strArguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim strText As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return If(p.ExitCode = 0, strText, Nothing)
     End Function
 
     ''' <summary>

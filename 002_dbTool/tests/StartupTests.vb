@@ -40,6 +40,7 @@ Public Class StartupTests
         Dialogs.OnShown(Of frmKeyCode)(Sub(f)
                                            strText = f.txtStatusBar.Text
                                            f.Close()
+                                           f.Dispose()
                                        End Sub)
         Global.dbTool.modLicense.CheckIfOkToStart()
         Return strText
