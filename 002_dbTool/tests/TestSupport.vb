@@ -136,6 +136,9 @@ Module TestSupport
             CType(doc.SelectSingleNode("//appSettings/add[@key='" & mstrKey & "']"), XmlElement).SetAttribute("value", strValue)
             doc.Save(strFile)
             ConfigurationManager.RefreshSection("appSettings")
+            ' Mono's RefreshSection does nothing; dropping its cached configuration reads the file again.
+            Dim system As Object = GetType(ConfigurationManager).GetField("configSystem", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+            system.GetType().GetField("cfg", BindingFlags.NonPublic Or BindingFlags.Instance)?.SetValue(system, Nothing)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
