@@ -54,8 +54,9 @@ Public Class DialogTests
 
     ''' <summary>
     ''' Opens Tools > Register and clicks OK with each "name|key"; returns the status texts, with
-    ''' "False" added where OK is disabled. The dialog is closed without its Close button. The
-    ''' clicks run after the answer returns: Mono's timer does not tick inside its own tick, so a
+    ''' "False" added where OK is disabled. Close, as the trial runs, disposes the dialog without
+    ''' ending the program (a dialog left undisposed crashes Mono's finalizer). The clicks run
+    ''' after the answer returns: Mono's timer does not tick inside its own tick, so a
     ''' message box shown there would not be answered.
     ''' </summary>
     Private Function Register(ByVal ParamArray strEntries As String()) As List(Of String)
@@ -68,7 +69,7 @@ Public Class DialogTests
                                                                      f.btnOk.PerformClick()
                                                                      lstStatus.Add(f.txtStatusBar.Text & If(f.btnOk.Enabled, "", "False"))
                                                                  Next
-                                                                 f.Close()
+                                                                 f.btnClose.PerformClick()
                                                              End Sub)))
         MainForm.RegisterToolStripMenuItem.PerformClick()
         Return lstStatus
