@@ -207,7 +207,9 @@ Public Class DatabaseTests
     End Function
 
     Private Function Stored(ByVal strTable As String, ByVal strColumn As String) As String
-        Return Global.dbTool.modDB.ExeQueryReturnStr("select Description from tblDataDictionary where [Table Name] = '" & strTable & "' and [Column Name] = '" & strColumn & "'")
+        Dim dt As DataTable = Global.dbTool.modDB.GetData("select [Table Name], [Column Name], Description from tblDataDictionary")
+        Return dt.Rows.Cast(Of DataRow)().Where(Function(r) r(0).ToString() = strTable AndAlso r(1).ToString() = strColumn) _
+            .Select(Function(r) r(2).ToString()).SingleOrDefault()
     End Function
 
     Private Function Texts(ByVal lv As ListView) As String()
