@@ -11,8 +11,8 @@ Public Class ConnectionRecordTests
         ' A deletion reaches the file when the program closes, so the file is brought up to date first.
         StopProgram()
         Dim intBefore As Integer = Records().Count
-        Add("UrSql", "srv1", "db1", "pw1")
-        Add("UrWin", "srv2", "db2", Nothing)
+        SaveRecord("UrSql", "srv1", "db1", "pw1")
+        SaveRecord("UrWin", "srv2", "db2", Nothing)
         Assert.IsFalse(MainForm.txtUid.Enabled Or MainForm.txtPwd.Enabled)
         Dim r = Records()
         Assert.AreEqual(intBefore + 2, r.Count)
@@ -58,27 +58,11 @@ Public Class ConnectionRecordTests
     <Test>
     Public Sub RecordWithAFieldMissingIsRefused()
         Dim intBefore As Integer = Records().Count
-        Add("UrNoServer", "", "db1", "pw1")
+        SaveRecord("UrNoServer", "", "db1", "pw1")
         Assert.AreEqual(" Server name is missing. ", MainForm.txtStatusBar.Text)
-        Add("UrNoLogin", "srv1", "db1", "")
+        SaveRecord("UrNoLogin", "srv1", "db1", "")
         Assert.AreEqual(" User Name is missing.  Password is missing. ", MainForm.txtStatusBar.Text)
         Assert.AreEqual(intBefore, Records().Count)
-    End Sub
-
-    ''' <summary>New, the fields, then Save; a password of Nothing chooses Windows Authentication.</summary>
-    Private Sub Add(ByVal strName As String, ByVal strServer As String, ByVal strDb As String, ByVal strPwd As String)
-        EnsureProgramStarted()
-        With MainForm
-            .tabDb.SelectedIndex = 0
-            .btnNew.PerformClick()
-            .txtName.Text = strName
-            .txtServer.Text = strServer
-            .txtDb.Text = strDb
-            If strPwd Is Nothing Then .rbWindow.Checked = True Else .rbSql.Checked = True
-            If strPwd <> "" Then .txtUid.Text = "sa"
-            .txtPwd.Text = strPwd
-            .btnAddElement.PerformClick()
-        End With
     End Sub
 
     Private Function Records() As List(Of System.Xml.Linq.XElement)

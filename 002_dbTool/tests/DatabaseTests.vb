@@ -198,7 +198,7 @@ Public Class DatabaseTests
         Dim item = lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = strTable AndAlso i.SubItems(1).Text = strColumn)
         lv.SelectedItems.Clear()
         item.Selected = True
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
+        RaiseClick(lv)
         If strText IsNot Nothing Then
             MainForm.txtDataDescription.Text = strText
             MainForm.btnDictionaryUpdate.PerformClick()

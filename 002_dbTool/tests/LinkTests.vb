@@ -31,7 +31,7 @@ Public Class LinkTests
         Using f As New frmRegister
             f.Show()
             For Each lbl In {f.lblwebsite, f.lblWebRegister}
-                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lbl, {EventArgs.Empty})
+                RaiseClick(lbl)
             Next
             f.btnRegister.PerformClick()
             f.Close()

@@ -70,19 +70,26 @@ Module TestSupport
     ''' record's fields, Save, then Set db Connection.
     ''' </summary>
     Public Sub Connect(ByVal strDatabase As String)
+        SaveRecord(strDatabase, NewDatabase(strDatabase), strDatabase, Password)
+        MainForm.btndbDefault.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' New, the fields, then Save on the db Connection tab; a password of Nothing chooses Windows
+    ''' Authentication, and an empty one leaves the user name empty too.
+    ''' </summary>
+    Public Sub SaveRecord(ByVal strName As String, ByVal strServer As String, ByVal strDb As String, ByVal strPwd As String)
         EnsureProgramStarted()
-        Dim strServer As String = NewDatabase(strDatabase)
         With MainForm
             .tabDb.SelectedIndex = 0
             .btnNew.PerformClick()
-            .txtName.Text = strDatabase
+            .txtName.Text = strName
             .txtServer.Text = strServer
-            .txtDb.Text = strDatabase
-            .rbSql.Checked = True
-            .txtUid.Text = "sa"
-            .txtPwd.Text = Password
+            .txtDb.Text = strDb
+            If strPwd Is Nothing Then .rbWindow.Checked = True Else .rbSql.Checked = True
+            If strPwd <> "" Then .txtUid.Text = "sa"
+            .txtPwd.Text = strPwd
             .btnAddElement.PerformClick()
-            .btndbDefault.PerformClick()
         End With
     End Sub
 
@@ -103,6 +110,11 @@ Module TestSupport
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop While Now < dtmEnd
+    End Sub
+
+    ''' <summary>Raises a control's Click, for controls that have no PerformClick.</summary>
+    Public Sub RaiseClick(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
     End Sub
 
     Public Sub ClickColumn(ByVal lv As ListView, ByVal intColumn As Integer)
