@@ -6,9 +6,15 @@ Public Class frmEncrypt
     End Sub
 
     ''' <summary>
-    ''' Shows the text in the form CryptDecrypt gives, as the config file keeps IniCnt.
+    ''' Shows a count in the form CryptDecrypt gives, as the config file keeps IniCnt: digits alone
+    ''' that CheckDate reads back into an Int16. Other text is not encrypted.
     ''' </summary>
     Private Sub btnEncrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEncrypt.Click
+        Me.txtEncrypted.Text = String.Empty
+        If Not Int16.TryParse(Me.txtValue.Text, Globalization.NumberStyles.None, Nothing, Nothing) Then
+            MsgBox("Value must be a whole number from 0 to " & Int16.MaxValue & ".")
+            Exit Sub
+        End If
         Me.txtEncrypted.Text = CryptDecrypt(Me.txtValue.Text)
     End Sub
 

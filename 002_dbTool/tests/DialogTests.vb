@@ -19,22 +19,27 @@ Public Class DialogTests
     End Sub
 
     <Test>
-    Public Sub EncryptOfZeroGivesTheShippedIniCnt()
+    Public Sub EncryptGivesTheShippedIniCntOfZeroAndNothingForAName()
         EnsureProgramStarted()
         Assert.IsFalse(MainForm.EncryptToolStripMenuItem.Available)
-        Dim strEncrypted As String = Nothing
+        Dim strEncrypted As String = Nothing, strOfName As String = Nothing
         Using AppSetting("Admin", "True")
             StopProgram()
             StartProgram()
             Assert.IsTrue(MainForm.EncryptToolStripMenuItem.Available)
-            Dialogs.OnShown(Of frmEncrypt)(Sub(f)
-                                               f.txtValue.Text = "0"
-                                               f.btnEncrypt.PerformClick()
-                                               strEncrypted = f.txtEncrypted.Text
-                                               f.btnClose.PerformClick()
-                                           End Sub)
+            Dialogs.OnShown(Of frmEncrypt)(Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                                     f.txtValue.Text = "0"
+                                                                     f.btnEncrypt.PerformClick()
+                                                                     strEncrypted = f.txtEncrypted.Text
+                                                                     f.txtValue.Text = "Tester Person"
+                                                                     f.btnEncrypt.PerformClick()
+                                                                     strOfName = f.txtEncrypted.Text
+                                                                     f.btnClose.PerformClick()
+                                                                 End Sub)))
             MainForm.EncryptToolStripMenuItem.PerformClick()
         End Using
+        Assert.AreEqual({"Value must be a whole number from 0 to 32767."}, Dialogs.Messages)
+        Assert.AreEqual("", strOfName)
         StopProgram()
         StartProgram()
 
