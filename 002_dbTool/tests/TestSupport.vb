@@ -17,12 +17,14 @@ Module TestSupport
 
     ''' <summary>
     ''' A fresh working folder of the tests' own, with the "c:" folder that MONO_IOMAP maps
-    ''' "c:\data.ini" into.
+    ''' "c:\data.ini" into, and the shipped, empty list of connection records, as the build keeps
+    ''' the records of an earlier run.
     ''' </summary>
     Public Sub MakeWorkingFolder()
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "dbTool.Tests." & Process.GetCurrentProcess().Id)
         Directory.CreateDirectory(Path.Combine(strFolder, "c:"))
         Directory.SetCurrentDirectory(strFolder)
+        File.Copy(Path.Combine(Application.StartupPath, "../../../../src/ConnectionStrings.xml"), Global.dbTool.Xml.mXmlFilePath, True)
     End Sub
 
     Public ReadOnly Property IniPath As String
