@@ -1,6 +1,7 @@
 using System;
 using System.ComponentModel;
 using System.Drawing;
+using System.IO;
 using System.Text.RegularExpressions;
 using System.Windows.Forms;
 
@@ -99,12 +100,15 @@ namespace EldaRel.Forms
         }
 
         /// <summary>
-        /// Loads the file as RichTextBox.LoadFile does. Mono does not raise TextChanged for a loaded
-        /// file, so it is raised here, as on Windows, and the loaded text is coloured.
+        /// Loads a rich text file (one that starts with "{\rtf") as rich text, any other as plain
+        /// text: Mono's SaveFile writes plain text, whose line breaks reading it as rich text would
+        /// drop. Mono does not raise TextChanged for a loaded file, so it is raised here, as on
+        /// Windows, and the loaded text is coloured.
         /// </summary>
         public new void LoadFile(string path)
         {
-            base.LoadFile(path);
+            bool rich = File.ReadAllText(path).StartsWith(@"{\rtf", StringComparison.Ordinal);
+            base.LoadFile(path, rich ? RichTextBoxStreamType.RichText : RichTextBoxStreamType.PlainText);
             OnTextChanged(EventArgs.Empty);
         }
 

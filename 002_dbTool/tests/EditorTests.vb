@@ -29,7 +29,8 @@ Public Class EditorTests
     Public Sub SaveThenOpenBringsTheQueryBack()
         Dim strFile As String = Path.GetFullPath("EditorTests.dbq")
         File.Delete(strFile)
-        MainForm.rtbQuery.Text = "select 1"
+        Dim strQuery As String = "select 2 -- two" & vbLf & "select 3"
+        MainForm.rtbQuery.Text = strQuery
 
         AnswerFileDialog(strFile)
         MainForm.SaveToolStripMenuItem.PerformClick()
@@ -40,8 +41,8 @@ Public Class EditorTests
         MainForm.OpenToolStripMenuItem.PerformClick()
         Pump(300)
 
-        Assert.AreEqual("select 1", MainForm.rtbQuery.Text)
-        Assert.AreEqual("select _", Marked(MainForm.rtbQuery, Color.Blue))
+        Assert.AreEqual(strQuery, MainForm.rtbQuery.Text)
+        Assert.AreEqual("select _ __ ___" & vbLf & "select _", Marked(MainForm.rtbQuery, Color.Blue))
         File.Delete(strFile)
     End Sub
 
