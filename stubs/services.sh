@@ -3,7 +3,8 @@
 #                      each print lands as a PDF in ~/PDF.
 #   start_sql_standin PORT DATA USER PASSWORD
 #                      the SQL Server stand-in (SqlServerStandIn) on 127.0.0.1:PORT, one SQLite
-#                      file DATA/NAME.db a database; returns once it listens.
+#                      file DATA/NAME.db a database; returns once it listens, with its
+#                      process id in sql_standin_pid (empty where one already listened).
 stubs_dir=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 
 start_printer() {
@@ -15,10 +16,12 @@ start_printer() {
 }
 
 start_sql_standin() {
+    sql_standin_pid=
     mkdir -p "$2"
     (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null && return 0
     dotnet "$stubs_dir/SqlServerStandIn/bin/Release/net10.0/SqlServerStandIn.dll" \
         --port "$1" --data "$2" --user "$3" --password "$4" >>/tmp/SqlServerStandIn.log 2>&1 &
+    sql_standin_pid=$!
     for _ in $(seq 50); do
         (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null && return 0
         sleep 0.2
