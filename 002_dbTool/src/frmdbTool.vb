@@ -279,8 +279,8 @@ Partial Public Class frmDB
             Cursor = Cursors.Default
             ' A return value of -1 is treated as failure; any other value is a row count.
             If lRows <> -1 Then
-                Me.lvResults.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
                 Me.tabDb.SelectedIndex = 5
+                Me.lvResults.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
                 DisPlayMsg(lRows & " Rows returned.", "")
             Else
                 DisPlayMsg("Error", "Red")
