@@ -83,10 +83,12 @@ Module modDB
                 .Connection = sqlConn
             End With
 
-            myReader = dbCommand.ExecuteReader()
+            ' Closing the reader closes its connection too.
+            myReader = dbCommand.ExecuteReader(CommandBehavior.CloseConnection)
 
             GetReader = myReader
         Catch ex As Exception
+            If dbCommand IsNot Nothing Then dbCommand.Connection.Close()
             MsgBox(ex.Message & " in GetReader")
             GetReader = Nothing
         Finally

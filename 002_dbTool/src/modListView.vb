@@ -96,6 +96,7 @@ Module modListView
         Catch ex As Exception
             MsgBox("Error in SetUpListView " & ex.Message)
         Finally
+            If rs IsNot Nothing Then rs.Close()
             rs = Nothing
         End Try
 

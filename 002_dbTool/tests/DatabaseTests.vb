@@ -168,9 +168,14 @@ Public Class DatabaseTests
             .btnQuery.PerformClick()
             Assert.AreEqual({"Bob"}, Texts(.lvResults))
 
+            ' With one pooled connection, each query must hand it back, after an error too.
+            SetConnectionString(GetConnectionString() & ";Max Pool Size=1;Connect Timeout=2")
             Query("select * from Ordrs", "")
             Assert.AreEqual(4, .tabDb.SelectedIndex)
             Assert.AreEqual("Error", .txtStatusBar.Text)
+            Query("select * from t", "")
+            Query("select * from t", "")
+            Assert.AreEqual("2 Rows returned.", .txtStatusBar.Text)
             ' The stand-in sends the error once; Mono's SqlClient gives its message twice.
             Assert.AreEqual(1, Dialogs.Messages.Count)
             StringAssert.EndsWith("Invalid object name 'Ordrs'. in GetReader", Dialogs.Messages(0))
