@@ -316,7 +316,7 @@ Module modDB
                 For nColIndex As Integer = 0 To lv.Columns.Count - 1
                     If lv.Columns(nColIndex).Width > 0 Then
                         'hidden columns have width = 0 in listview
-                        .Cells(1, nColIndex + 1).Value = lv.Columns(nColIndex).Name
+                        .Cells(1, cnt + 1).Value = lv.Columns(nColIndex).Text
                         cnt = cnt + 1
                     End If
                 Next
@@ -324,9 +324,13 @@ Module modDB
                 Dim nRow As Integer = 1
 
                 For nIndex As Integer = 0 To lv.Items.Count - 1
-                    For nColIndex As Integer = 0 To cnt - 1
-                        .Cells(nRow + 1, nColIndex + 1).Value _
-                            = lv.Items(nIndex).SubItems(nColIndex).Text
+                    cnt = 0
+                    For nColIndex As Integer = 0 To lv.Columns.Count - 1
+                        If lv.Columns(nColIndex).Width > 0 Then
+                            cnt = cnt + 1
+                            .Cells(nRow + 1, cnt).Value _
+                                = lv.Items(nIndex).SubItems(nColIndex).Text
+                        End If
                     Next
                     nRow = nRow + 1
                 Next
@@ -340,7 +344,8 @@ Module modDB
             GC.Collect()
             ExportToExcel = True
         Catch ex As Exception
-            XL.ActiveWorkbook.Close()
+            If XL.ActiveWorkbook IsNot Nothing Then XL.ActiveWorkbook.Close()
+            XL.Quit()
 
             ErrorHandler(ex.Message)
             ExportToExcel = False

@@ -20,6 +20,12 @@ Public Class ExportTests
         MainForm.btnExcelExport.PerformClick()
         Assert.AreEqual("Data exported.", MainForm.txtStatusBar.Text)
         Assert.AreEqual("PartNo|Name / 1|Bolt / 2|Nut", Exported())
+        ' A column dragged to no width is left out, and the others keep their data.
+        MainForm.lvResults.Columns(0).Width = 0
+        File.Delete(mstrFile)
+        Answer("DialogForm", mstrFile)
+        MainForm.btnExcelExport.PerformClick()
+        Assert.AreEqual("Name / Bolt / Nut", Exported())
     End Sub
 
     <Test>
