@@ -279,7 +279,9 @@ Module modDB
             MyConnection.Execute("SELECT * INTO [Sheet1] IN '' " & _
                      "[Excel 8.0;Database=" & strFolderPath & "\book1.xls] " & _
                      "FROM Customers")
+            MyConnection.Close()
             MyConnection = Nothing
+            Export = True
         Catch ex As Exception
             ErrorHandler(ex.Message)
 

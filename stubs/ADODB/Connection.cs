@@ -1,5 +1,6 @@
 // Stand-in for the ADODB interop assembly (ADO Connection). It is not ADO: it only lets callers
-// build; Open and Execute throw, because ADO (a Windows COM library) is not available here.
+// build; Open and Execute throw, because ADO (a Windows COM library) is not available here, and
+// Close has nothing to close.
 using System;
 
 namespace ADODB
@@ -9,6 +10,7 @@ namespace ADODB
         string ConnectionString { get; set; }
         void Open();
         void Execute(string commandText);
+        void Close();
     }
 
     public class ConnectionClass : Connection
@@ -17,5 +19,6 @@ namespace ADODB
         public string ConnectionString { get; set; }
         public void Open() { throw new NotSupportedException(Msg); }
         public void Execute(string commandText) { throw new NotSupportedException(Msg); }
+        public void Close() { }
     }
 }
