@@ -296,7 +296,7 @@ Module Xml
                 nodeStrings.RemoveChild(nodeRemove)
                 mintRecNbr = mintRecNbr - 1
                 mMaxCnt = mMaxCnt - 1
-                If mintRecNbr = 0 Then
+                If mintRecNbr = 0 And mMaxCnt > 0 Then
                     mintRecNbr = 1
                 End If
                 DisplayRecord(mintRecNbr)

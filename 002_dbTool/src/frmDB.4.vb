@@ -74,7 +74,7 @@ Partial Public Class frmDB
                 ' empty string instead.
                 Dim columnItem As ListViewItem = lvTable.GetItemAt(e.X, e.Y)
                 If columnItem IsNot Nothing Then
-                    CopyToClipBoardForRichTextBox(lvTable.SelectedItems(0).Text)
+                    CopyToClipBoardForRichTextBox(columnItem.Text)
                 Else
                     CopyToClipBoardForRichTextBox("")
                 End If
@@ -169,9 +169,9 @@ Partial Public Class frmDB
         Else
             Me.Height = 343
         End If
-        ' Only AppLocationX is tested. AppLocationY is read without a check, and a missing Y
-        ' becomes 0.
-        If ConfigurationManager.AppSettings("AppLocationX") > -1 Then
+        ' Only AppLocationX is tested, and a missing X gives the default place. AppLocationY is
+        ' read without a check, and a missing Y becomes 0.
+        If ConfigurationManager.AppSettings("AppLocationX") IsNot Nothing AndAlso ConfigurationManager.AppSettings("AppLocationX") > -1 Then
             Me.Location = New Point(CType(ConfigurationManager.AppSettings("AppLocationX"), Integer), CType(ConfigurationManager.AppSettings("AppLocationY"), Integer))
         Else
             Me.Location = New Point(270, 180)

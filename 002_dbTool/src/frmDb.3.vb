@@ -124,7 +124,8 @@ Partial Public Class frmDB
                     FillCboTables()
 
 
-                    bCboTablesLoaded = True
+                    ' A list that failed to load is loaded again on the next visit.
+                    bCboTablesLoaded = cboTables.DataSource IsNot Nothing
                     'Reset cursor to Arrow
                     Cursor = Cursors.Default
                     DisPlayMsg("", "")

@@ -210,11 +210,10 @@ Partial Public Class frmDB
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 Dim itm As ListViewItem = lvColumns.GetItemAt(e.X, e.Y)
                 If Not itm Is Nothing Then
-                    ' The copied text is column name, six spaces, then table name. It is taken
-                    ' from the first selected row, not from the row under the pointer.
-                    ' Right-clicking empty space copies an empty string.
-                    CopyToClipBoardForRichTextBox(lvColumns.SelectedItems(0).Text & _
-                    "      " & lvColumns.SelectedItems(0).SubItems(1).Text)
+                    ' The copied text is column name, six spaces, then table name, taken from
+                    ' the row under the pointer. Right-clicking empty space copies an empty string.
+                    CopyToClipBoardForRichTextBox(itm.Text & _
+                    "      " & itm.SubItems(1).Text)
                 Else
                     CopyToClipBoardForRichTextBox("")
                 End If
@@ -287,6 +286,7 @@ Partial Public Class frmDB
             End If
 
         Catch ex As Exception
+            Cursor = Cursors.Default
             ErrorHandler(ex.Message)
         End Try
     End Sub
@@ -298,9 +298,9 @@ Partial Public Class frmDB
             Beep()
             Return
         End If
-        ' Cancelling the InputBox returns an empty string, and printing still goes ahead with an
-        ' empty title.
+        ' Cancelling the InputBox returns an empty string, and then nothing is printed.
         strPrintTitle = InputBox("Please enter a title", "Title", "db Query Tool Query Results")
+        If strPrintTitle = String.Empty Then Return
         PrintOrPreviewLv(CPrintReportString.PrintPreview.Print, strPrintTitle, Me.lvResults)
     End Sub
 
@@ -509,6 +509,7 @@ Partial Public Class frmDB
             DisPlayMsg(lRows & " Rows returned.", "")
 
         Catch ex As Exception
+            Cursor = Cursors.Default
             ErrorHandler(ex.Message)
         End Try
     End Sub
@@ -542,6 +543,7 @@ Partial Public Class frmDB
         frmAbout.Top = (Me.Top + (Me.Height - frmAbout.Height) / 2)
         frmAbout.Left = (Me.Left + ((Me.Width - frmAbout.Width) / 2))
         frmAbout.ShowDialog()
+        frmAbout.Dispose()
     End Sub
 
     Private Sub ContextToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextToolStripMenuItem.Click
@@ -563,7 +565,7 @@ Partial Public Class frmDB
         Dim strFile As String
         strFile = SetQueryPath()
         If strFile = "Cancel" Then Return
-        Me.rtbQuery.SaveFile(strFile)
+        Me.rtbQuery.SaveFile(strFile, RichTextBoxStreamType.PlainText)
     End Sub
 
 

@@ -194,10 +194,11 @@ Module modListView
                     ' assignment rounding. For example, width 110 gives 18.33 chars, and "Column"
                     ' (6) gets 0.5 + 18.33 - 6 = 12.83, so 13 spaces.
                     intExtend = 0.5 + lngLen - lngCol
-                    ' When the name is longer than the column, the name plus half a character sets
-                    ' the width, and the total counts that instead.
+                    ' When the name is longer than the column, the name and one space set the
+                    ' column's width, and the total counts the name plus half a character.
                     If intExtend < 0 Then
-                        intExtend = 0.5 + lngCol
+                        intExtend = 1
+                        objPrintStructureListView.PrintColumnWidth = lngCol + 1
                         dblTotalWidth = dblTotalWidth + 0.5 + lngCol
                     Else
                         dblTotalWidth = dblTotalWidth + lngLen

@@ -29,7 +29,7 @@ Public Module modUtilies
     Public Sub WriteLog(ByVal strMsg As String, Optional ByVal strLogName As String = "")
 
         Dim strPath As String = Application.ExecutablePath
-        Dim strExeName As String = Application.ProductName & ".EXE"
+        Dim strExeName As String = System.IO.Path.GetFileName(strPath)
         strPath = Replace(strPath, strExeName, "", , , CompareMethod.Text)
 
         If strLogName = String.Empty Then strLogName = "ErrorLog.txt"
@@ -98,6 +98,9 @@ Public Module modUtilies
             mSmtpClient.Send(mmMessage)
         Catch eErr As Exception
             MsgBox("Error: " & eErr.ToString)
+        Finally
+            mmMessage.Dispose()
+            mSmtpClient.Dispose()
         End Try
     End Sub
 #End Region
