@@ -5,11 +5,11 @@
 # ~/dbTool, where "c:\data.ini" is kept. Without a display it runs under Xvfb.
 set -u
 cd "$(dirname "$0")" && root=$(pwd)
-dotnet build 002_dbTool/src/dbTool.vbproj -nologo -v q && dotnet build stubs/SqlServerStandIn -c Release -nologo -v q || exit 1
+dotnet build dbTool/src/dbTool.vbproj -nologo -v q && dotnet build stubs/SqlServerStandIn -c Release -nologo -v q || exit 1
 . stubs/services.sh
 start_printer
 start_sql_standin 1433 "${SQLSTANDIN_DATA:-$HOME/dbTool/data}" sa "${SQLSTANDIN_PASSWORD:-dbTool-1}" || exit 1
 export MONO_IOMAP=all MONO_HELP_VIEWER="$root/stubs/helpviewer.sh" FONTCONFIG_FILE="$root/stubs/fonts.conf"
 mkdir -p "$HOME/dbTool/c:" && cd "$HOME/dbTool" || exit 1
-exe="$root/002_dbTool/src/bin/Debug/net48/dbTool.exe"
+exe="$root/dbTool/src/bin/Debug/net48/dbTool.exe"
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe"; else exec xvfb-run -a mono "$exe"; fi

@@ -5,7 +5,7 @@
 # The last line says "N passed, N failed".
 set -u
 cd "$(dirname "$0")" && root=$(pwd)
-for project in 002_dbTool/tests/dbTool.Tests.vbproj 001_EldaRelForms/example/EldaRelFormsExample.csproj; do
+for project in dbTool/tests/dbTool.Tests.vbproj EldaRelForms/example/EldaRelFormsExample.csproj; do
     dotnet build "$project" -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 done
 dotnet build stubs/SqlServerStandIn -c Release -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
@@ -17,7 +17,7 @@ export MONO_IOMAP=all FONTCONFIG_FILE="$root/stubs/fonts.conf"
 log=$(mktemp)
 # Mono now and then fails to open Xvfb's display at start; such a run is tried again.
 for try in 1 2 3; do
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$root/002_dbTool/tests/bin/Debug/net48/dbTool.Tests.exe" "$@" 2>&1 | tee "$log"
+    xvfb-run -a -s "-screen 0 1280x1024x24" mono "$root/dbTool/tests/bin/Debug/net48/dbTool.Tests.exe" "$@" 2>&1 | tee "$log"
     rc=${PIPESTATUS[0]}
     grep -q "Could not open display" "$log" || break
 done
