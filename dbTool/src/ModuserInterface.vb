@@ -186,7 +186,7 @@ Module ModuserInterface
             ' CreateDictionaryTable clears the flag.
             If mblnDictionaryPopulated Then Exit Sub
             'get data dictionary with parameters
-            If SqlTableExixts("tblDataDictionary") Then
+            If SqlTableExists("tblDataDictionary") Then
                 Call GetDataDictionaryWithDescriptions(frmDB.lvDictionary)
                 frmDB.btnAddTable.Visible = False
                 frmDB.txtDataDescription.Visible = True
@@ -273,7 +273,7 @@ Module ModuserInterface
     ''' Returns True only when the query yields 1. Any other value, or an exception, gives False.
     ''' Quotes in the name are doubled.
     ''' </summary>
-    Public Function SqlTableExixts(ByVal strTable As String) As Boolean
+    Public Function SqlTableExists(ByVal strTable As String) As Boolean
 
         Dim strSql As String, lngReturncode As Long
 

@@ -49,7 +49,7 @@ Partial Public Class frmDB
         txtStatusBar.Text = lvTable.SelectedItems(0).Text
     End Sub
 
-    Private Sub btnOK_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim lRows As Long
         Dim strQuery As String
 
@@ -91,7 +91,7 @@ Partial Public Class frmDB
         End Try
     End Sub
 
-    Private Sub btnData_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnData.Click
+    Private Sub btnData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnData.Click
         Dim itemCurrent As New ListViewItem
         Dim collSelected As ListView.SelectedListViewItemCollection
         Dim lRows As Long
@@ -164,7 +164,7 @@ Partial Public Class frmDB
         End Try
     End Sub
 
-    Private Sub lvColumns_Click1(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvColumns.Click
+    Private Sub lvColumns_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvColumns.Click
     End Sub
 
     Private Sub lvColumns_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvColumns.ColumnClick
@@ -223,7 +223,7 @@ Partial Public Class frmDB
         End Try
     End Sub
 
-    Private Sub lvColumns_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvColumns.SelectedIndexChanged
+    Private Sub lvColumns_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvColumns.SelectedIndexChanged
         lvData.Clear()
     End Sub
 
@@ -309,7 +309,7 @@ Partial Public Class frmDB
         MoveNext()
     End Sub
 
-    Private Sub btnLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevious.Click
+    Private Sub btnPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevious.Click
         DisPlayMsg("", "")
         MovePrevious()
     End Sub
