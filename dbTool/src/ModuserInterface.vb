@@ -210,8 +210,6 @@ Module ModuserInterface
     Public Sub GetDataDictionaryWithDescriptions(ByVal lv As ListView)
 
         Dim lng As Long, strSql As String
-        Dim strListingType As String = ""
-        Dim strGetListingType As String = ""
 
         Try
             DisPlayMsg("", "")
@@ -243,8 +241,6 @@ Module ModuserInterface
     Public Sub GetDataDictionary(ByVal lv As ListView)
 
         Dim lng As Long, strSql As String
-        Dim strListingType As String = ""
-        Dim strGetListingType As String = ""
 
         Try
             DisPlayMsg("", "")

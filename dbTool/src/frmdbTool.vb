@@ -409,7 +409,6 @@ Partial Public Class frmDB
     End Sub
 
     Private Sub btnSampleTableData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSampleTableData.Click
-        Dim itemCurrent As New ListViewItem
         Dim lRows As Long
         Dim strQuery As String
 

@@ -19,8 +19,7 @@ Module ModConfigue
 
             Dim myAssemblyPath As String = myExecutingAssembly.Location
 
-            Dim sLocation As String = myAssemblyPath
-            sLocation = System.IO.Path.GetDirectoryName(myAssemblyPath)
+            Dim sLocation As String = System.IO.Path.GetDirectoryName(myAssemblyPath)
 
 
 
@@ -60,8 +59,7 @@ Module ModConfigue
 
             Dim myAssemblyPath As String = myExecutingAssembly.Location
 
-            Dim sLocation As String = myAssemblyPath
-            sLocation = System.IO.Path.GetDirectoryName(myAssemblyPath)
+            Dim sLocation As String = System.IO.Path.GetDirectoryName(myAssemblyPath)
 
             myFileInfo = New FileInfo(sLocation & "\" & mstrApplicationConfig)
 

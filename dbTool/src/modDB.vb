@@ -8,8 +8,7 @@ Module modDB
     
     Public Function GetConnectionString() As String
         Try
-            GetConnectionString = mdbConnectionString
-            Return GetConnectionString
+            Return mdbConnectionString
         Catch ex As Exception
             MsgBox("Error in GetConnectionString " & ex.Message)
             GetConnectionString = Nothing
@@ -69,9 +68,6 @@ Module modDB
     Public Function GetReader(ByVal strSql As String) As SqlDataReader
         Dim dbCommand As SqlCommand
         Try
-
-            Dim myReader As SqlDataReader
-
             Dim sqlConn As SqlConnection
 
             sqlConn = New SqlConnection(GetConnectionString)
@@ -84,9 +80,7 @@ Module modDB
             End With
 
             ' Closing the reader closes its connection too.
-            myReader = dbCommand.ExecuteReader(CommandBehavior.CloseConnection)
-
-            GetReader = myReader
+            GetReader = dbCommand.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
             If dbCommand IsNot Nothing Then dbCommand.Connection.Close()
             MsgBox(ex.Message & " in GetReader")
@@ -147,22 +141,20 @@ Module modDB
     End Sub
     Public Function ExeQueryReturnLong(ByVal strSql As String) As Long
         Dim cmd As SqlCommand
-        Dim adoConn As SqlConnection
+        Dim sqlConn As SqlConnection
         Try
-            Dim lngResults As Long
-            adoConn = New SqlConnection()
-            adoConn.ConnectionString = GetConnectionString()
+            sqlConn = New SqlConnection()
+            sqlConn.ConnectionString = GetConnectionString()
 
             cmd = New SqlCommand()
             With cmd
                 .CommandType = CommandType.Text
                 .CommandText = strSql
-                .Connection = adoConn
+                .Connection = sqlConn
                 .Connection.Open()
 
-                lngResults = .ExecuteScalar()
+                ExeQueryReturnLong = .ExecuteScalar()
             End With
-            ExeQueryReturnLong = lngResults
         Catch ex As Exception
 
             MsgBox(ex.Message & " in ExeQueryReturnLong")
@@ -171,30 +163,28 @@ Module modDB
             If Not cmd Is Nothing Then
                 cmd.Dispose()
             End If
-            If Not adoConn Is Nothing Then
-                adoConn.Close()
+            If Not sqlConn Is Nothing Then
+                sqlConn.Close()
             End If
 
         End Try
     End Function
-    Public Function ExeQueryReturnStr(ByVal strProcedure As String) As String
+    Public Function ExeQueryReturnStr(ByVal strSql As String) As String
         Dim cmd As SqlCommand
-        Dim adoConn As SqlConnection
+        Dim sqlConn As SqlConnection
         Try
-            Dim strResults As String
-            adoConn = New SqlConnection()
-            adoConn.ConnectionString = GetConnectionString()
+            sqlConn = New SqlConnection()
+            sqlConn.ConnectionString = GetConnectionString()
 
             cmd = New SqlCommand()
             With cmd
                 .CommandType = CommandType.Text
-                .CommandText = strProcedure
-                .Connection = adoConn
+                .CommandText = strSql
+                .Connection = sqlConn
                 .Connection.Open()
 
-                strResults = .ExecuteScalar()
+                ExeQueryReturnStr = .ExecuteScalar()
             End With
-            ExeQueryReturnStr = strResults
         Catch ex As Exception
 
             MsgBox(ex.Message & " in ExeQueryReturnStr")
@@ -203,8 +193,8 @@ Module modDB
             If Not cmd Is Nothing Then
                 cmd.Dispose()
             End If
-            If Not adoConn Is Nothing Then
-                adoConn.Close()
+            If Not sqlConn Is Nothing Then
+                sqlConn.Close()
             End If
 
         End Try

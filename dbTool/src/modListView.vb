@@ -14,7 +14,7 @@ Module modListView
 
         Dim rs As SqlDataReader
         Dim lngLen As Long, lngTotalWidth As Long, lngCount As Long
-        Dim dbix As ColumnHeader
+        Dim colHeader As ColumnHeader
         Dim lvItem As ListViewItem
         Dim intCnt As Short, FieldType As String
 
@@ -25,9 +25,9 @@ Module modListView
             With LV
                 .Clear()
                 For intCnt = 0 To rs.FieldCount - 1
-                    dbix = New ColumnHeader
-                    dbix.Text = rs.GetName(intCnt)
-                    dbix.Name = rs.GetName(intCnt)
+                    colHeader = New ColumnHeader
+                    colHeader.Text = rs.GetName(intCnt)
+                    colHeader.Name = rs.GetName(intCnt)
                     ' The start width is 4 pixels per header character, so "Name" is 16. Strings
                     ' then take 3.5 times that: 56.
                     lngLen = (Len(rs.GetName(intCnt))) * 4
@@ -43,25 +43,25 @@ Module modListView
                             ' becomes 75. A longer header keeps its own width.
                             If lngLen < 100 Then lngLen = 75
                         Case "SqlInteger"
-                            dbix.TextAlign = HorizontalAlignment.Right
+                            colHeader.TextAlign = HorizontalAlignment.Right
                             If lngLen < 100 Then lngLen = 50
                         Case "SqlDouble"
-                            dbix.TextAlign = HorizontalAlignment.Right
+                            colHeader.TextAlign = HorizontalAlignment.Right
                             If lngLen < 100 Then lngLen = 60
                         Case "SqlInt32"
-                            dbix.TextAlign = HorizontalAlignment.Right
+                            colHeader.TextAlign = HorizontalAlignment.Right
                             If lngLen < 100 Then lngLen = 60
                         Case "SqlBoolean"
-                            dbix.TextAlign = HorizontalAlignment.Right
+                            colHeader.TextAlign = HorizontalAlignment.Right
                             If lngLen < 100 Then lngLen = 50
                     End Select
 
-                    dbix.Width = lngLen
-                    lngTotalWidth = lngTotalWidth + dbix.Width
-                    LV.Columns.Add(dbix)
+                    colHeader.Width = lngLen
+                    lngTotalWidth = lngTotalWidth + colHeader.Width
+                    LV.Columns.Add(colHeader)
 
                 Next
-                dbix = Nothing
+                colHeader = Nothing
                 Do While rs.Read
                     lvItem = New ListViewItem
                     If IsDBNull(rs(0)) Then
