@@ -24,7 +24,7 @@ Module Xml
             ErrorHandler(ex.Message)
         End Try
     End Sub
-    Public Function DisplayRecord(ByVal mintRecNbr As Integer) As Integer
+    Public Function DisplayRecord(ByVal intRecNbr As Integer) As Integer
 
         Dim ctr As Integer
         mThisRec = Nothing
@@ -36,7 +36,7 @@ Module Xml
             For Each mThisRec In mxmlDoc.Item("Connection")
                 If mThisRec.Name = "String" Then
                     ctr = ctr + 1
-                    If ctr = mintRecNbr Then
+                    If ctr = intRecNbr Then
                         Exit For
                     End If
                 End If
@@ -51,7 +51,7 @@ Module Xml
                 End With
                 DisplayRecord = 0
                 Exit Function
-            ElseIf ctr <> mintRecNbr Then
+            ElseIf ctr <> intRecNbr Then
                 DisplayRecord = ctr
                 Exit Function
             End If
